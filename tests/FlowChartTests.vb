@@ -15,7 +15,7 @@ Public Class FlowChartTests
             .VerfahrensstufeEnum = MaschinenEnum.EnumVerfahrensstufenTyp.Membranmodul})
         fc.MeasurementList.Add(New clsExportMessung With {.Id = 10, .Name = "Zulaufmenge", .BMKZ = "=ZM+F1", .Verfahrensstufe = "Zulauf",
             .TypEnum = MaschinenEnum.EnumMessungenTyp.F, .VerfahrensstufeEnum = MaschinenEnum.EnumVerfahrensstufenTyp.Zulaufmessung})
-        fc.MeasurementList.Add(New clsExportMessung With {.Id = 11, .Name = "Sauerstoff", .Messbereich = "0-10 mg/l",
+        fc.MeasurementList.Add(New clsExportMessung With {.Id = 11, .Name = "Druck", .Messbereich = "0-10 bar",
             .TypEnum = MaschinenEnum.EnumMessungenTyp.Druck, .VerfahrensstufeEnum = MaschinenEnum.EnumVerfahrensstufenTyp.SBR})
         Return fc
     End Function
@@ -24,7 +24,7 @@ Public Class FlowChartTests
     Public Sub Serialize_writes_variant_machines_and_measuring_points()
         Dim xml = Seriaz.Serialize_Object_FlowChartInformation(Sample())
         For Each part In {"<Verfahren>SBR</Verfahren>", "<TypEnum>Kreiselpumpe</TypEnum>", "<VerfahrensstufeEnum>Membranmodul</VerfahrensstufeEnum>",
-                          "<StrasseTypEnum>PWKreiselpumpen</StrasseTypEnum>", "<leistungq>120.5</leistungq>", "<Name>Sauerstoff</Name>", "<TypEnum>Druck</TypEnum>"}
+                          "<StrasseTypEnum>PWKreiselpumpen</StrasseTypEnum>", "<leistungq>120.5</leistungq>", "<Name>Druck</Name>", "<TypEnum>Druck</TypEnum>"}
             Assert.Contains(part, xml)
         Next
     End Sub
@@ -45,7 +45,7 @@ Public Class FlowChartTests
         Assert.Equal(2, back.MeasurementList.Count)
         Assert.Equal({"Zulaufmenge", "=ZM+F1", "Zulauf"}, {back.MeasurementList(0).Name, back.MeasurementList(0).BMKZ, back.MeasurementList(0).Verfahrensstufe})
         Assert.Equal(MaschinenEnum.EnumMessungenTyp.F, back.MeasurementList(0).TypEnum)
-        Assert.Equal("0-10 mg/l", back.MeasurementList(1).Messbereich)
+        Assert.Equal("0-10 bar", back.MeasurementList(1).Messbereich)
         Assert.Equal(MaschinenEnum.EnumMessungenTyp.Druck, back.MeasurementList(1).TypEnum)
         Assert.Equal(MaschinenEnum.EnumVerfahrensstufenTyp.SBR, back.MeasurementList(1).VerfahrensstufeEnum)
     End Sub
