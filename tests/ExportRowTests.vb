@@ -54,9 +54,7 @@ Public Class ExportRowTests
         source.VerfahrensstufeEnum = MaschinenEnum.EnumVerfahrensstufenTyp.Belebung
         source.StrasseTypEnum = MaschinenEnum.EnumStrassenTyp.Rund
         target.AssignValues(source)
-        For Each p In GetType(clsExportMaschine).GetProperties()
-            If p.Name <> "StufeIndex" AndAlso p.Name <> "MaschineIndex" Then Assert.True(Equals(p.GetValue(source), p.GetValue(target)), p.Name)
-        Next
+        AssertSameProperties(source, target, "StufeIndex", "MaschineIndex")
         Assert.Equal({1, 2}, {target.StufeIndex, target.MaschineIndex})
 
         target.AssignValues(Nothing)

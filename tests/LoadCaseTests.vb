@@ -16,12 +16,6 @@ Public Class LoadCaseTests
         Return lf
     End Function
 
-    Private Shared Sub AssertSameValues(expected As LastfallVar, actual As LastfallVar)
-        For Each p As PropertyInfo In GetType(LastfallVar).GetProperties()
-            Assert.True(Equals(p.GetValue(expected), p.GetValue(actual)), p.Name)
-        Next
-    End Sub
-
     <Fact>
     Public Sub Serialize_masks_every_double_quote()
         Dim text = Seriaz.Serialize_Object_LastfallVar(Filled())
@@ -37,14 +31,14 @@ Public Class LoadCaseTests
         Dim source = Filled()
         Dim copy = Seriaz.DeSerialize_Object_LastfallVar(Seriaz.Serialize_Object_LastfallVar(source))
         Assert.NotSame(source, copy)
-        AssertSameValues(source, copy)
+        AssertSameProperties(source, copy)
     End Sub
 
     <Fact>
     Public Sub DeSerialize_reads_plain_quotes_and_rejects_malformed_text()
         Dim source = Filled()
         Dim plain = Seriaz.Serialize_Object_LastfallVar(source).Replace("$$##$$", """")
-        AssertSameValues(source, Seriaz.DeSerialize_Object_LastfallVar(plain))
+        AssertSameProperties(source, Seriaz.DeSerialize_Object_LastfallVar(plain))
         Assert.Throws(Of InvalidOperationException)(Function() Seriaz.DeSerialize_Object_LastfallVar("<LastfallVar><T>1</LastfallVar>"))
         Assert.Throws(Of InvalidOperationException)(Function() Seriaz.DeSerialize_Object_LastfallVar("<LastfallVar><T>abc</T></LastfallVar>"))
     End Sub
@@ -69,6 +63,6 @@ Public Class LoadCaseTests
         Dim copy = source.clone()
         copy.üsd = -1
         copy.OVhmin_check = False
-        AssertSameValues(Filled(), source)
+        AssertSameProperties(Filled(), source)
     End Sub
 End Class
