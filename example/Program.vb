@@ -6,7 +6,7 @@ Imports Serialization
 ''' </summary>
 Module Program
     Function Main(args As String()) As Integer
-        Dim fileName = IO.Path.GetFullPath(args(0))
+        Dim fileName = args(0)
         Dim fc As New FlowChartInformation With {.Verfahren = VerfahrenEnum.SBR}
         fc.MachineList.Add(New clsExportMaschine(New MaschinenEnum.aggregat With {.ort = "Zulauf", .art = "Kreiselpumpe", .pmotor = 7.5F,
                                                  .leistungq = 120, .qeinheit = "m³/h"}, "ZPW", "P1", "Zulaufpumpe") With {.Id = 1, .BMKZ = "=ZPW+P1", .IstVonDB = True})

@@ -779,9 +779,9 @@ Public Module Seriaz
         ' then returns.
         WriteStringToFile = False
         Dim directoryName As String = IO.Path.GetDirectoryName(fileName)
-        ' If the folder cannot be created, the function ends here with False and no write is
-        ' tried.
-        If (Not IO.Directory.Exists(directoryName)) Then
+        ' A file name without a folder part is written in the current directory. If the folder
+        ' cannot be created, the function ends here with False and no write is tried.
+        If (directoryName <> "" AndAlso Not IO.Directory.Exists(directoryName)) Then
             Try
                 IO.Directory.CreateDirectory(directoryName)
             Catch

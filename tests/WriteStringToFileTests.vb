@@ -6,6 +6,7 @@ Public Class WriteStringToFileTests
     Public Sub Writes_creates_folder_overwrites_and_appends()
         Dim root = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
         Dim file = Path.Combine(root, "neu", "text.xml")
+        Dim bare = Path.GetRandomFileName()
         Try
             Assert.True(Seriaz.WriteStringToFile("erste", file))
             Assert.Equal("erste", IO.File.ReadAllText(file))
@@ -13,7 +14,10 @@ Public Class WriteStringToFileTests
             Assert.Equal("zweite", IO.File.ReadAllText(file))
             Assert.True(Seriaz.WriteStringToFile("+dritte", file, True))
             Assert.Equal("zweite+dritte", IO.File.ReadAllText(file))
+            Assert.True(Seriaz.WriteStringToFile("hier", bare))
+            Assert.Equal("hier", IO.File.ReadAllText(bare))
         Finally
+            IO.File.Delete(bare)
             Directory.Delete(root, True)
         End Try
     End Sub
