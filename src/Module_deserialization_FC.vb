@@ -702,7 +702,7 @@ Public Module Seriaz
     'Verfahren
     Public Function DeSerialize_Object_LastfallVar(ByVal str As String) As LastfallVar
 
-        Dim verfahren_listFromXML As New LastfallVar
+        Dim lastfallFromXML As LastfallVar
         Dim myXmlSerializer As XmlSerializer = New XmlSerializer(GetType(LastfallVar))
         ' Undoes the substitution made in Serialize_Object_LastfallVar: every "$$##$$" becomes a
         ' double quote again, e.g. version=$$##$$1.0$$##$$ becomes version="1.0". Text that
@@ -712,10 +712,10 @@ Public Module Seriaz
         str = str.Replace("$$##$$", Chr(34))
         Dim rdr As New StringReader(str)
         ' The caller receives a copy, not the instance built by the serializer.
-        verfahren_listFromXML = DirectCast(myXmlSerializer.Deserialize(rdr), LastfallVar).clone
+        lastfallFromXML = DirectCast(myXmlSerializer.Deserialize(rdr), LastfallVar)
 
         rdr.Close()
-        Return verfahren_listFromXML.clone
+        Return lastfallFromXML.clone
 
     End Function
 
@@ -745,14 +745,14 @@ Public Module Seriaz
     'Verfahren
     Public Function DeSerialize_Object_FlowChartInformation(ByVal str As String) As FlowChartInformation
 
-        Dim verfahren_listFromXML As New FlowChartInformation
+        Dim flowChartFromXML As FlowChartInformation
         Dim myXmlSerializer As XmlSerializer = New XmlSerializer(GetType(FlowChartInformation))
         ' This pair keeps double quotes as they are, so its text format differs from the
         ' LastfallVar pair's.
         Dim rdr As New StringReader(str)
-        verfahren_listFromXML = DirectCast(myXmlSerializer.Deserialize(rdr), FlowChartInformation)
+        flowChartFromXML = DirectCast(myXmlSerializer.Deserialize(rdr), FlowChartInformation)
         rdr.Close()
-        Return verfahren_listFromXML
+        Return flowChartFromXML
 
     End Function
 
