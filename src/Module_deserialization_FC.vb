@@ -719,9 +719,9 @@ Public Module Seriaz
 
     End Function
 
-    '''<summary>
-    'Objekt wird in einen XML String umgewandelt
-    '''<summary>
+    ''' <summary>
+    ''' Objekt wird in einen XML String umgewandelt
+    ''' </summary>
     Public Function Serialize_Object_LastfallVar(ByVal obj As Object) As String
 
         ' obj must be a LastfallVar. The serializer is built for that type and throws
@@ -756,9 +756,9 @@ Public Module Seriaz
 
     End Function
 
-    '''<summary>
-    'Objekt wird in einen XML String umgewandelt
-    '''<summary>
+    ''' <summary>
+    ''' Objekt wird in einen XML String umgewandelt
+    ''' </summary>
     Public Function Serialize_Object_FlowChartInformation(ByVal obj As FlowChartInformation) As String
 
         Dim myXmlSerializer As XmlSerializer = New XmlSerializer(GetType(FlowChartInformation))
