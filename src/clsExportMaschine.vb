@@ -279,7 +279,7 @@ Public Class clsExportMaschine
     ''' <summary>
     ''' Export as Excel string array
     ''' </summary>
-    ''' <returns>String Array for Execel Export. Entries of aggregat!</returns>
+    ''' <returns>String Array for Excel Export. Entries of aggregat!</returns>
     Public Function ToExcelStringArray() As String()
         ' 23 cells, indices 0 to 22, each a fixed column. Cells not set below (4, 5, 8, 9, 11, 15
         ' to 17, 20 to 22) stay Nothing.
@@ -288,28 +288,27 @@ Public Class clsExportMaschine
         ' array is still returned.
         Try
             tmp(0) = id_.ToString
-            tmp(1) = maschine_.Ort
+            tmp(1) = maschine_.ort
             tmp(2) = BMKZ_
             tmp(3) = name_
             tmp(6) = hersteller_
-            tmp(7) = maschine_.Art
+            tmp(7) = maschine_.art
             tmp(10) = spannung_
             ' Cells 12 and 13 are written only when IstVonDB is True; otherwise they stay empty.
             If istVonDB_ Then
                 ' A value of zero or below leaves the cell empty instead of showing 0.
-                If maschine_.Pmotor > 0 Then
+                If maschine_.pmotor > 0 Then
                     ' "N" uses the current culture's number format, e.g. 1234.5 gives "1,234.50"
                     ' under en-US and "1.234,50" under de-DE.
-                    tmp(12) = maschine_.Pmotor.ToString("N")
+                    tmp(12) = maschine_.pmotor.ToString("N")
                 End If
                 If maschine_.paufnahme > 0 Then
                     tmp(13) = maschine_.paufnahme.ToString("N")
                 End If
             End If
             tmp(14) = U_
-            ' Visual Basic names ignore case, so leistungQ and Leistungq are the same member.
-            If maschine_.leistungQ > 0 Then
-                tmp(18) = maschine_.Leistungq.ToString("N")
+            If maschine_.leistungq > 0 Then
+                tmp(18) = maschine_.leistungq.ToString("N")
             End If
             ' The unit is written even when cell 18 stays empty.
             tmp(19) = maschine_.qeinheit
