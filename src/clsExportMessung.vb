@@ -266,12 +266,10 @@ Public Class clsExportMessung
         Dim tmp(6) As String
         ' If anything throws, the cells set so far are returned with the rest Nothing.
         Try
-            ' counter is never changed here, so it always addresses cell 0.
-            Dim counter As Integer = 0
             ' Cells are fixed positions, so the order of these assignments does not affect the
             ' row.
             tmp(2) = verfahrensstufe_
-            tmp(counter) = CStr(id_)
+            tmp(0) = CStr(id_)
             tmp(3) = BMKZ_
             tmp(4) = name_
 
