@@ -711,10 +711,10 @@ Public Module Seriaz
         ' InvalidOperationException.
         str = str.Replace("$$##$$", Chr(34))
         Dim rdr As New StringReader(str)
-        ' The caller receives a copy, not the instance built by the serializer.
         lastfallFromXML = DirectCast(myXmlSerializer.Deserialize(rdr), LastfallVar)
 
         rdr.Close()
+        ' The caller receives a copy, not the instance built by the serializer.
         Return lastfallFromXML.clone
 
     End Function
